@@ -535,7 +535,7 @@ ErrHandler:
                         Dim Result As Object = ComputeMD5Hash(sig)
 
                         'trim off the path so just the filename and extension are kept
-                        strFileName = sig.Substring(sig.LastIndexOf("\") + 1)
+                        strFileName = sig.Substring(sig.LastIndexOf(Path.DirectorySeparatorChar) + 1)
                         'Adds the resultant signature to the grid
                         With lstSigs.Items.Add(strFileName)
                             .SubItems.Add("MD5")
@@ -554,7 +554,7 @@ ErrHandler:
                     For Each sig In files
                         Dim Result As Object = ComputeSHA1Hash(sig)
                         'trim off the path so just the filename and extension are kept
-                        strFileName = sig.Substring(sig.LastIndexOf("\") + 1)
+                        strFileName = sig.Substring(sig.LastIndexOf(Path.DirectorySeparatorChar) + 1)
                         ProgressBar1.Value += 1
 
                         'Adds the signature to the grid
@@ -578,7 +578,7 @@ ErrHandler:
                         Dim Result2 As Object = ComputeSHA1Hash(sig)
 
                         'trim off the path so just the filename and extension are kept
-                        strFileName = sig.Substring(sig.LastIndexOf("\") + 1)
+                        strFileName = sig.Substring(sig.LastIndexOf(Path.DirectorySeparatorChar) + 1)
                         ProgressBar1.Value += 1
 
                         'Adds the resultant signature to the grid
@@ -604,7 +604,7 @@ ErrHandler:
                     For Each sig In files
                         Dim Result As Object = ComputeSHA256Hash(sig)
                         'trim off the path so just the filename and extension are kept
-                        strFileName = sig.Substring(sig.LastIndexOf("\") + 1)
+                        strFileName = sig.Substring(sig.LastIndexOf(Path.DirectorySeparatorChar) + 1)
                         ProgressBar1.Value += 1
 
                         'Adds the signature to the grid
@@ -732,7 +732,7 @@ ErrHandler:
                 Dim source_fn As String = dlgOpen.FileName
 
                 'Changes the filename to the DBComparefile listed in the target path
-                DBfilename = EncFileName & "\DBCompareFile.xml"
+                DBfilename = EncFileName & Path.DirectorySeparatorChar & "DBCompareFile.xml"
                 decfilename = DBfilename & "1"
 
                 'If the files already exists it is deleted and replaced with the current encrypted
@@ -1392,8 +1392,8 @@ ErrHandler2:
 
             Dim i As Integer
             For i = 0 To UBound(Dirs)
-                Dim SubStrings() As String = Split(Dirs(i), "\")
-                LoadDirectory(DirectoryPath & "\" & SubStrings(UBound(SubStrings)))
+                Dim SubStrings() As String = Split(Dirs(i), Path.DirectorySeparatorChar)
+                LoadDirectory(DirectoryPath & Path.DirectorySeparatorChar & SubStrings(UBound(SubStrings)))
             Next
 
         Catch

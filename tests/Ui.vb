@@ -18,10 +18,11 @@ Module Ui
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                For Each o As Form In Application.OpenForms
-                                   If TypeOf o IsNot EaGLeCheck2.frmMain AndAlso o.Visible AndAlso Not done.Contains(o) AndAlso seen.Count < answers.Length Then
+                                   If TypeOf o IsNot EaGLeCheck2.frmMain AndAlso o.Visible AndAlso Not done.Contains(o) Then
                                        done.Add(o)
                                        seen.Add(o.Text)
-                                       answers(seen.Count - 1)(o)
+                                       'a dialog past those expected is closed, and shows in what is returned
+                                       If seen.Count > answers.Length Then o.Close() Else answers(seen.Count - 1)(o)
                                        Exit For
                                    End If
                                Next

@@ -6,7 +6,6 @@ Public Class DbCompareTests
 
     'A first table, then Component/Signature/Category rows (SHA1 of alpha, beta and gamma), and the files to drop
     Private Function Reference(ByVal dir As String) As String
-        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData))
         Dim xml As String = Path.Combine(dir, "ref.xml")
         File.WriteAllText(xml, "<Reference><Info><Name>Test</Name></Info>" &
             "<File><Component>a.txt</Component><Signature>BE76331B95DFC399CD776D2FC68021E0DB03CC4F</Signature><Category>Security</Category></File>" &

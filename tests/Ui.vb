@@ -5,6 +5,10 @@ Imports System.Reflection
 Module Ui
 
     Function Shown() As EaGLeCheck2.frmMain
+        'as on a desktop: a file dialog with no folder of its own starts at the Desktop folder,
+        'and DB Compare keeps its working copies in the application data folder
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData))
         Dim f As New EaGLeCheck2.frmMain()
         f.Show()
         Application.DoEvents()
@@ -16,9 +20,15 @@ Module Ui
         Dim seen As New List(Of String)
         Dim done As New HashSet(Of Form)
         Dim t As New Timer With {.Interval = 100}
+        Dim ticks As Integer = 0
         AddHandler t.Tick, Sub()
+                               ticks += 1
                                For Each o As Form In Application.OpenForms
-                                   If TypeOf o IsNot EaGLeCheck2.frmMain AndAlso o.Visible AndAlso Not done.Contains(o) Then
+                                   'after 20 seconds every dialog still open is closed, so that a test fails rather than hangs
+                                   If TypeOf o IsNot EaGLeCheck2.frmMain AndAlso o.Visible AndAlso ticks > 200 Then
+                                       o.Close()
+                                       Exit For
+                                   ElseIf TypeOf o IsNot EaGLeCheck2.frmMain AndAlso o.Visible AndAlso Not done.Contains(o) Then
                                        done.Add(o)
                                        seen.Add(o.Text)
                                        'a dialog past those expected is closed, and shows in what is returned

@@ -94,9 +94,4 @@ Module Ui
     Function Rows(ByVal f As EaGLeCheck2.frmMain) As List(Of String)
         Return f.lstSigs.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & " " & i.SubItems(1).Text & " " & i.SubItems(2).Text).ToList()
     End Function
-
-    Function Hex(ByVal algorithm As String, ByVal text As String) As String
-        Dim h = System.Security.Cryptography.HashAlgorithm.Create(algorithm)
-        Return BitConverter.ToString(h.ComputeHash(System.Text.Encoding.UTF8.GetBytes(text))).Replace("-", "")
-    End Function
 End Module

@@ -752,6 +752,7 @@ ErrHandler:
                 'It just loads it into a dataset and passes it on to be analysed, presumably in a way
                 'similar to the encrypted file.
                 Dim decryptOK As Boolean = False
+                decrypterr = False
                 Try
                     DecryptFile(DBfilename, decfilename, Defkey1, Defkey2)
                     decryptOK = True

@@ -75,6 +75,11 @@ Public Class DbCompareTests
             Assert.Equal({"Select DB Source File", "Warning"}, Run(Sub() f.MenuItem1.PerformClick(), Pick(plain), Press("Yes")))
             Raise(f, "DataGrid1_DragDrop", Dropped(Path.Combine(dir, "drop", "a.txt")))
             Assert.Equal({"a.txt Security OK"}, Results(f))
+            f.cmbClearDataGrid.PerformClick()
+            f.MenuItem1.PerformClick()
+            Assert.Equal({"Select DB Source File"}, Run(Sub() f.MenuItem1.PerformClick(), Pick(Encrypted(f, Reference(dir)))))
+            Raise(f, "DataGrid1_DragDrop", Dropped(Path.Combine(dir, "drop", "a.txt")))
+            Assert.Equal({"a.txt Security OK"}, Results(f))
         End Using
     End Sub
 End Class

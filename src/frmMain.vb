@@ -44,7 +44,7 @@ Public Class frmMain
             .Title = "Select files to signature"
             .Multiselect() = True
             .Filter = "All Files(*.*)|*.*"
-            .ShowDialog()
+            If .ShowDialog() <> DialogResult.OK Then Exit Sub
 
         End With
 
@@ -230,7 +230,7 @@ Public Class frmMain
 ErrHandler:
         'Clean up after the signature process is completed
         'Resets the progress bar back to 0
-        ProgressBar1.Visible = True
+        ProgressBar1.Visible = False
         ProgressBar1.Value = 0
 
         'Catches the error that might happen if too many files are selected at once.
@@ -238,6 +238,8 @@ ErrHandler:
             'Check to see if the description is a "too many files" error. If so,
             MsgBox("You can't select more than 200 files at a time using the 'Sigs' button. 'Thank you Microsoft!'. Try using drag-and-drop or selecting fewer files.", CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, MsgBoxStyle), "Stop")
 
+        ElseIf Err.Description <> "" Then
+            MsgBox(Err.Description, CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, MsgBoxStyle), "Error")
         End If
 
     End Sub
@@ -429,6 +431,7 @@ ErrHandler:
         On Error GoTo ErrHandler
 
         Dim files As String() = CType(e.Data.GetData(DataFormats.FileDrop, False), String())
+        Dim dropped As String() = files
         Dim intBytes As Long = UBound(files)
 
         'Test if what is dropped in the grid is a file or a folder
@@ -444,13 +447,13 @@ ErrHandler:
 
             'New function to get a directory listing and store a list of subdirectories to the
             'string array named subdirectoryEntries
-            If System.IO.Directory.Exists(files(y)) Then
+            If System.IO.Directory.Exists(dropped(y)) Then
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
 
                 'New code to prevent users from trying to load their whole NAS
                 tooLong = False
-                testDirSize = testDirSize + DirSize(New System.IO.DirectoryInfo(files(y)))
+                testDirSize = testDirSize + DirSize(New System.IO.DirectoryInfo(dropped(y)))
 
                 If testDirSize > 104857600 Then
                     If CStr(MsgBox("The object you have selected is larger than 100 Megabytes in size. Processing could take a long time and will use significant system resources. Do you wish to continue?", MsgBoxStyle.YesNo, "Warning")) = "7" Then
@@ -464,7 +467,7 @@ ErrHandler:
 
                 testDirSize = 0
 
-                LoadDirectory(files(y))
+                LoadDirectory(dropped(y))
                 intCount = 0
                 Dim intFiles As Integer = 0
 
@@ -476,12 +479,8 @@ ErrHandler:
 
                 intFiles -= 1
 
-                'Sizes the array to hold the files found in the directories
-                If y = 0 Then
-                    ReDim files(intFiles)
-                Else
-                    ReDim Preserve files(UBound(files) + 1)
-                End If
+                'Sizes the array to hold the files found in the directories after those already listed
+                ReDim Preserve files(newCounter + intFiles)
 
 
                 For Each xcntr As Object In subdirectoryEntries
@@ -506,6 +505,11 @@ ErrHandler:
                 'If more than one directory is doing a drag-and-drop
                 subdirectoryEntries = New Object() {}
 
+            Else
+                'A dropped file is listed as it is
+                ReDim Preserve files(newCounter)
+                files(newCounter) = dropped(y)
+                newCounter += 1
             End If
         Next
 
@@ -518,7 +522,7 @@ ErrHandler:
             Dim intMaxNumber As Object = UBound(files)
 
             'Starts the progress bar
-            ProgressBar1.Visible = False
+            ProgressBar1.Visible = True
             ProgressBar1.Maximum = (intMaxNumber + 1)
 
             'Implements the output to the grid that associated a filename with a signature
@@ -630,6 +634,7 @@ ErrHandler:
         Dim eT As String = Err.Description
         ProgressBar1.Visible = False
         ProgressBar1.Value = 0
+        If eT <> "" Then MsgBox(eT, CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, MsgBoxStyle), "Error")
 
     End Sub
 
@@ -697,6 +702,7 @@ ErrHandler:
                 .Title = "Select DB Source File"
                 .Filter = "EGL Files (EGL.*)|*.EGL"
                 .InitialDirectory = "C:\"
+                .FileName = ""
                 .ShowDialog()
             End With
 
@@ -705,6 +711,8 @@ ErrHandler:
             If dlgOpen.FileName = "" Then
                 MsgBox("No file selected", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "Process Cancelled")
                 MenuItem1.Checked = False
+                MenuItem8.Enabled = True
+                MenuItem9.Enabled = True
                 Label1.Visible = False
                 cmbSigMethod.Visible = True
                 lblSigMethods.Visible = True
@@ -872,6 +880,7 @@ ErrHandler:
         Dim bArrayIn(CInt(fsInput.Length - 1)) As Byte
 
         fsInput.Read(bArrayIn, 0, bArrayIn.Length)
+        fsInput.Close()
         DESStream.Write(bArrayIn, 0, bArrayIn.Length)
         DESStream.Close()
 
@@ -1046,6 +1055,7 @@ unknownError:
             With dlgSave
                 .Title = "Select a location to save export file"
                 .Filter = "Text file(*.*)|*.txt"
+                .FileName = ""
                 .ShowDialog()
             End With
 
@@ -1080,12 +1090,13 @@ unknownError:
         '           (string): ivKey: used to start the decryption process
         'Returns:   No return values
 
+        Dim fsInput As FileStream = Nothing
         Try
             Dim DES As New RijndaelManaged
             DES.Key = System.Text.Encoding.ASCII.GetBytes(sKey)
             DES.IV = System.Text.Encoding.ASCII.GetBytes(ivKey)
 
-            Dim fsInput As New FileStream(sInputFilename, FileMode.Open, FileAccess.Read)
+            fsInput = New FileStream(sInputFilename, FileMode.Open, FileAccess.Read)
 
             Dim desdencrypt As ICryptoTransform = DES.CreateDecryptor()
 
@@ -1097,6 +1108,8 @@ unknownError:
             srUnencryptedFile.Close()
         Catch ex As System.Security.Cryptography.CryptographicException
             MsgBox("This file does not appear to be encrypted. Do you wish to continue?", MsgBoxStyle.YesNo, "Warning")
+        Finally
+            If fsInput IsNot Nothing Then fsInput.Close()
         End Try
 
     End Sub
@@ -1158,7 +1171,10 @@ unknownError:
         Dim strFileName, thePath As String
 
         FolderBrowserDialog1.RootFolder = Environment.SpecialFolder.Desktop
-        FolderBrowserDialog1.ShowDialog()
+        If FolderBrowserDialog1.ShowDialog() <> DialogResult.OK Then
+            FileExt = ""
+            Exit Sub
+        End If
         thePath = FolderBrowserDialog1.SelectedPath
 
         'Added after "50 file limit bug was found. Applied to both directories
@@ -1204,7 +1220,7 @@ unknownError:
         Next
 
         'Sets the upper bound of the array to the number counted in the files in the folders
-        Dim dirs(filesCntr) As Object
+        Dim dirs(filesCntr - 1) As Object
 
         'Rescan the directory list
         For Each xcntr As Object In subdirectoryEntries
@@ -1249,8 +1265,8 @@ unknownError:
                     newInt += 1
                 End If
             Next
-            ReDim Preserve extFiles1(newInt)
-            ReDim dirs(newInt)
+            ReDim Preserve extFiles1(newInt - 1)
+            ReDim dirs(newInt - 1)
             FileExt = ""
             extFiles1.CopyTo(dirs, 0)
         End If
@@ -1260,7 +1276,7 @@ unknownError:
 
         'Starts the progress bar
         ProgressBar1.Visible = True
-        ProgressBar1.Maximum = y
+        ProgressBar1.Maximum = y + 1
 
         Select Case strSigMethod
             Case "MD5"
@@ -1367,6 +1383,8 @@ ErrHandler2:
             'Check to see if the description is a "too many files" error. If so,
             MsgBox("You can't select more than 200 files at a time using the 'Sigs' button. Try using drag-and-drop or selecting fewer files.", CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, MsgBoxStyle), "Stop")
 
+        ElseIf Err.Description <> "" Then
+            MsgBox(Err.Description, CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, MsgBoxStyle), "Error")
         End If
 
     End Sub
@@ -1416,7 +1434,7 @@ ErrHandler2:
         FolderBrowserDialog1.RootFolder = Environment.SpecialFolder.Desktop
 
         'Alows the directory to be selected
-        FolderBrowserDialog1.ShowDialog()
+        If FolderBrowserDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         'Put the path to a string
         strFolder = FolderBrowserDialog1.SelectedPath
@@ -1599,6 +1617,8 @@ ErrHandler3:
             'Check to see if the description is a "too many files" error. If so,
             MsgBox("You can't select more than 200 files at a time using the 'Sigs' button. Try using drag-and-drop or selecting fewer files.", CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, MsgBoxStyle), "Stop")
 
+        ElseIf Err.Description <> "" Then
+            MsgBox(Err.Description, CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, MsgBoxStyle), "Error")
         End If
 
     End Sub
@@ -1783,7 +1803,7 @@ ErrHandler3:
                 End If
 
             End If
-            ds.Tables(1).Rows(b).Delete()
+            If b < ds.Tables(1).Rows.Count Then ds.Tables(1).Rows(b).Delete()
 
         Next
 
@@ -1841,6 +1861,9 @@ ErrHandler3:
 
 ErrHandler4:
         Dim str As String = Err.Description
+        If str <> "" Then MsgBox(str, CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, MsgBoxStyle), "Error")
+        ProgressBar1.Visible = False
+        ProgressBar1.Value = 0
 
     End Sub
 

@@ -37,12 +37,19 @@ Public Class DbCompareTests
         Using f = Shown()
             Run(Sub() f.MenuItem3.PerformClick(), Pick(export), Press("OK"))
             Run(Sub() f.MenuItem1.PerformClick(), Pick(Encrypted(f, Reference(dir))))
-            Raise(f, "DataGrid1_DragDrop", Dropped(Path.Combine(dir, "drop")))
-            Dim expected = {"c.dat FRS Found-No Sig Match", "copy.txt Security Match-FileName Diff", "new.txt Unknown Not Found", "a.txt Security OK"}
+            'more files than the reference has rows
+            File.WriteAllText(Path.Combine(dir, "drop", "x.txt"), "x")
+            File.WriteAllText(Path.Combine(dir, "drop", "y.txt"), "y")
+            Assert.Empty(Run(Sub() Raise(f, "DataGrid1_DragDrop", Dropped(Path.Combine(dir, "drop")))))
+            Dim expected = {"c.dat FRS Found-No Sig Match", "copy.txt Security Match-FileName Diff", "new.txt Unknown Not Found", "x.txt Unknown Not Found", "y.txt Unknown Not Found", "a.txt Security OK"}
             Assert.Equal(expected, Results(f))
             Dim written As New DataSet
             written.ReadXml(export)
-            Assert.Equal(4, written.Tables("MatchList").Rows.Count)
+            Assert.Equal(6, written.Tables("MatchList").Rows.Count)
+            Using Locked(Path.Combine(dir, "drop"), "x.txt")
+                Assert.Equal({"Error"}, Run(Sub() Raise(f, "DataGrid1_DragDrop", Dropped(Path.Combine(dir, "drop", "x.txt"))), Press("OK")))
+            End Using
+            Assert.False(f.ProgressBar1.Visible)
             f.cmbClearDataGrid.PerformClick()
             Assert.Null(f.DataGrid1.DataSource)
         End Using
@@ -62,6 +69,9 @@ Public Class DbCompareTests
             Assert.Equal(4, Results(f).Count)
             f.MenuItem1.PerformClick()
             Assert.True(f.cmbSigMethod.Visible)
+            Assert.Equal({"Select DB Source File", "Process Cancelled"}, Run(Sub() f.MenuItem1.PerformClick(), Press("Cancel"), Press("OK")))
+            Assert.False(f.MenuItem1.Checked)
+            Assert.True(f.MenuItem8.Enabled)
         End Using
     End Sub
 

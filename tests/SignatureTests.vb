@@ -16,6 +16,12 @@ Public Class SignatureTests
             f.cmbSigMethod.Text = "MD5 & SHA1"
             Run(Sub() f.btnRunSigs.PerformClick(), Pick(Path.Combine(dir, "a.txt"), Path.Combine(dir, "b.dat")))
             Assert.Equal({"a.txt MD5 " & Md5Alpha, "a.txt SHA1 " & Sha1Alpha, "b.dat MD5 987BCAB01B929EB2C07877B224215C92", "b.dat SHA1 " & Sha1Beta}, Rows(f).OrderBy(Function(r) r))
+            'a cancel signs nothing, and a file that can't be read is told of
+            Run(Sub() f.btnRunSigs.PerformClick(), Press("Cancel"))
+            Assert.Equal(4, Rows(f).Count)
+            Using Locked(dir, "b.dat")
+                Assert.Equal({"Select files to signature", "Error"}, Run(Sub() f.btnRunSigs.PerformClick(), Pick(Path.Combine(dir, "b.dat")), Press("OK")))
+            End Using
         End Using
     End Sub
 
@@ -30,6 +36,12 @@ Public Class SignatureTests
             f.cmbSigMethod.Text = "SHA1"
             Raise(f, "DataGrid1_DragDrop", Dropped(dir))
             Assert.Equal({"a.txt SHA1 " & Sha1Alpha, "b.dat SHA1 " & Sha1Beta, "c.txt SHA1 " & Sha1Gamma}, Rows(f))
+            f.lstSigs.Items.Clear()
+            Assert.Empty(Run(Sub() Raise(f, "lstSigs_DragDrop", Dropped(Path.Combine(dir, "b.dat"), dir))))
+            Assert.Equal({"a.txt SHA1 " & Sha1Alpha, "b.dat SHA1 " & Sha1Beta, "b.dat SHA1 " & Sha1Beta, "c.txt SHA1 " & Sha1Gamma}, Rows(f))
+            Using Locked(dir, "b.dat")
+                Assert.Equal({"Error"}, Run(Sub() Raise(f, "lstSigs_DragDrop", Dropped(Path.Combine(dir, "b.dat"))), Press("OK")))
+            End Using
         End Using
     End Sub
 
@@ -51,8 +63,13 @@ Public Class SignatureTests
         Using f = Shown()
             f.cmbSigMethod.Text = "MD5"
             f.FolderBrowserDialog1.SelectedPath = dir
-            Run(Sub() f.MenuItem8.PerformClick(), Press("OK"))
+            Assert.Single(Run(Sub() f.MenuItem8.PerformClick(), Press("OK")))
             Assert.Equal({"a.txt MD5 " & Md5Alpha, "b.dat MD5 987BCAB01B929EB2C07877B224215C92", "c.txt MD5 05B048D7242CB7B8B57CFA3B1D65ECEA"}, Rows(f))
+            Run(Sub() f.MenuItem8.PerformClick(), Press("Cancel"))
+            Assert.Equal(3, Rows(f).Count)
+            Using Locked(dir, "b.dat")
+                Assert.Equal("Error", Run(Sub() f.MenuItem8.PerformClick(), Press("OK"), Press("OK"))(1))
+            End Using
         End Using
     End Sub
 
@@ -74,6 +91,11 @@ Public Class SignatureTests
             Run(Sub() f.MenuItem9.PerformClick(), Press("OK"))
             'sha1sum of the files' SHA1 signatures, sorted and joined
             Assert.Equal({dir & " SHA1 0ABB1024F497326B9CBE468D5AAF25CE1C9400F1"}, Rows(f))
+            Run(Sub() f.MenuItem9.PerformClick(), Press("Cancel"))
+            Assert.Single(Rows(f))
+            Using Locked(dir, "b.dat")
+                Assert.Equal("Error", Run(Sub() f.MenuItem9.PerformClick(), Press("OK"), Press("OK"))(1))
+            End Using
         End Using
     End Sub
 
@@ -88,6 +110,10 @@ Public Class SignatureTests
             Dim seen = Run(Sub() f.btnRunSigs.PerformClick(), Pick(Path.Combine(dir, "a.txt")), Press("Cancel"))
             Assert.Equal("Alert", seen(1))
             Assert.Single(File.ReadAllLines(export))
+            'turned off, then on again and cancelled, it exports nothing
+            f.MenuItem3.PerformClick()
+            Assert.Equal({"Select a location to save export file", "Transaction Not Completed"}, Run(Sub() f.MenuItem3.PerformClick(), Press("Cancel"), Press("OK")))
+            Assert.False(f.boolFileExp)
         End Using
     End Sub
 

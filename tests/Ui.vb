@@ -90,6 +90,11 @@ Module Ui
         Return dir
     End Function
 
+    'Holds a file open so that no one else can read it
+    Function Locked(ByVal dir As String, ByVal name As String) As FileStream
+        Return New FileStream(Path.Combine(dir, name), FileMode.Open, FileAccess.Read, FileShare.None)
+    End Function
+
     'Rows of the signature list as "name type signature"
     Function Rows(ByVal f As EaGLeCheck2.frmMain) As List(Of String)
         Return f.lstSigs.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & " " & i.SubItems(1).Text & " " & i.SubItems(2).Text).ToList()

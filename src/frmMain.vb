@@ -1856,14 +1856,12 @@ ErrHandler3:
 
         '-------------------------------DB Comp Function Stuff___end------------------------------
 
+ErrHandler4:
         ProgressBar1.Visible = False
         ProgressBar1.Value = 0
 
-ErrHandler4:
         Dim str As String = Err.Description
         If str <> "" Then MsgBox(str, CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, MsgBoxStyle), "Error")
-        ProgressBar1.Visible = False
-        ProgressBar1.Value = 0
 
     End Sub
 

@@ -1167,7 +1167,7 @@ unknownError:
 
         On Error GoTo ErrHandler2
 
-        Dim y, ext As Integer
+        Dim y, intFile As Integer
         Dim strFileName, thePath As String
 
         FolderBrowserDialog1.RootFolder = Environment.SpecialFolder.Desktop
@@ -1255,18 +1255,18 @@ unknownError:
         'Code added to filter results for directory with process
         If FileExt <> "" Then
             Dim extFiles1(filesCntr) As String
-            Dim newInt As Int32
+            Dim intExtFiles As Int32
             For Each s In dirs
                 If InStr(s, "." & UCase(FileExt)) <> 0 Then
-                    extFiles1.SetValue(s, newInt)
-                    newInt += 1
+                    extFiles1.SetValue(s, intExtFiles)
+                    intExtFiles += 1
                 ElseIf InStr(s, "." & LCase(FileExt)) <> 0 Then
-                    extFiles1.SetValue(s, newInt)
-                    newInt += 1
+                    extFiles1.SetValue(s, intExtFiles)
+                    intExtFiles += 1
                 End If
             Next
-            ReDim Preserve extFiles1(newInt - 1)
-            ReDim dirs(newInt - 1)
+            ReDim Preserve extFiles1(intExtFiles - 1)
+            ReDim dirs(intExtFiles - 1)
             FileExt = ""
             extFiles1.CopyTo(dirs, 0)
         End If
@@ -1281,10 +1281,10 @@ unknownError:
         Select Case strSigMethod
             Case "MD5"
 
-                For ext = 0 To y
+                For intFile = 0 To y
 
-                    Dim Result As Object = ComputeMD5Hash(dirs(ext))
-                    strFileName = System.IO.Path.GetFileName(dirs(ext))
+                    Dim Result As Object = ComputeMD5Hash(dirs(intFile))
+                    strFileName = System.IO.Path.GetFileName(dirs(intFile))
                     ProgressBar1.Value += 1
 
                     'Adds the signature in the grid
@@ -1302,9 +1302,9 @@ unknownError:
                 Next
 
             Case "SHA1"
-                For ext = 0 To y
-                    Dim Result As Object = ComputeSHA1Hash(dirs(ext))
-                    strFileName = System.IO.Path.GetFileName(dirs(ext))
+                For intFile = 0 To y
+                    Dim Result As Object = ComputeSHA1Hash(dirs(intFile))
+                    strFileName = System.IO.Path.GetFileName(dirs(intFile))
                     ProgressBar1.Value += 1
 
                     'Adds the signature in the grid
@@ -1322,11 +1322,11 @@ unknownError:
                 Next
 
             Case "MD5 & SHA1"
-                For ext = 0 To y
+                For intFile = 0 To y
                     'run both signatures and load to "result" and "result2"
-                    Dim Result As Object = ComputeMD5Hash(dirs(ext))
-                    Dim Result2 As Object = ComputeSHA1Hash(dirs(ext))
-                    strFileName = System.IO.Path.GetFileName(dirs(ext))
+                    Dim Result As Object = ComputeMD5Hash(dirs(intFile))
+                    Dim Result2 As Object = ComputeSHA1Hash(dirs(intFile))
+                    strFileName = System.IO.Path.GetFileName(dirs(intFile))
 
                     ProgressBar1.Value += 1
 
@@ -1351,10 +1351,10 @@ unknownError:
                 Next
 
             Case "SHA256"
-                For ext = 0 To y
+                For intFile = 0 To y
                     'run the signature and load to "result"
-                    Dim Result As Object = ComputeSHA256Hash(dirs(ext))
-                    strFileName = System.IO.Path.GetFileName(dirs(ext))
+                    Dim Result As Object = ComputeSHA256Hash(dirs(intFile))
+                    strFileName = System.IO.Path.GetFileName(dirs(intFile))
 
                     ProgressBar1.Value += 1
 
@@ -1630,12 +1630,12 @@ ErrHandler3:
         'Returns:   no input values
 
         Dim strFileName As String
-        Dim pigweed As Int32
+        Dim matchCase As Int32
 
         On Error GoTo ErrHandler4
 
         Dim arrFiles As Object = files
-        Dim intError As Integer
+        Dim intExtFiles As Integer
         Dim intFiles As Integer
 
         'New code to filter results for DB comp
@@ -1644,19 +1644,19 @@ ErrHandler3:
             Dim extFiles1(UBound(arrFiles)) As String
             For Each extFiles In arrFiles
                 If InStr(extFiles, "." & UCase(FileExt)) <> 0 Then
-                    extFiles1.SetValue(extFiles, intError)
-                    intError += 1
+                    extFiles1.SetValue(extFiles, intExtFiles)
+                    intExtFiles += 1
                 ElseIf InStr(extFiles, "." & LCase(FileExt)) <> 0 Then
-                    extFiles1.SetValue(extFiles, intError)
-                    intError += 1
+                    extFiles1.SetValue(extFiles, intExtFiles)
+                    intExtFiles += 1
                 End If
             Next
-            If intError = 0 Then
+            If intExtFiles = 0 Then
                 MsgBox("No files found with the selected extension", MsgBoxStyle.OkOnly, "No results")
                 GoTo ErrHandler4
             End If
-            ReDim Preserve extFiles1(intError - 1)
-            ReDim arrFiles(intError - 1)
+            ReDim Preserve extFiles1(intExtFiles - 1)
+            ReDim arrFiles(intExtFiles - 1)
             extFiles1.CopyTo(arrFiles, 0)
 
         End If
@@ -1712,14 +1712,14 @@ ErrHandler3:
             Dim drMatches() As DataRow
 
             'calculate the amount of matching rows to determine matches
-            pigweed = 1
+            matchCase = 1
             drMatches = ds.Tables(1).Select("Signature = '" & sig & "' AND Component = '" & strFileName.Replace("'", "''") & "'")
 
             'Now store the find results into the datatable for future loading
             If drMatches.Length > 1 Then
 
                 Dim newRow As DataRow = dtMatches.NewRow
-                pigweed = 5
+                matchCase = 5
                 newRow("Component") = strFileName
                 newRow("Signature") = sig
                 newRow("Category") = "Mult Categories"
@@ -1730,11 +1730,11 @@ ErrHandler3:
 
                 'Metric for: "Found in the reference file but with the wrong file category. Its probably ok"
                 If drMatches.Length = 0 Then
-                    pigweed = 2
+                    matchCase = 2
                     drMatches = ds.Tables(1).Select("Component = '" & strFileName.Replace("'", "''") & "'")
 
                     If drMatches.Length > 1 Then
-                        pigweed = 3
+                        matchCase = 3
                         Dim newRow As DataRow = dtMatches.NewRow
                         newRow("Component") = strFileName
                         newRow("Signature") = sig
@@ -1743,14 +1743,14 @@ ErrHandler3:
                         dtMatches.Rows.Add(newRow)
 
                     ElseIf drMatches.Length = 0 Then
-                        pigweed = 4
+                        matchCase = 4
                         'Signature does not exist
 
                         drMatches = ds.Tables(1).Select("Signature = '" & sig & "'")
 
                         If drMatches.Length > 1 Then
 
-                            pigweed = 6
+                            matchCase = 6
 
                             Dim newRow As DataRow = dtMatches.NewRow
                             newRow("Component") = strFileName
@@ -1765,7 +1765,7 @@ ErrHandler3:
                 End If
 
                 'Rows already added for multiple categories are not imported again
-                If pigweed <> 3 And pigweed <> 6 Then
+                If matchCase <> 3 And matchCase <> 6 Then
 
                     'if the file matches a signature that is within a known file
                     If drMatches.Length = 0 Then
@@ -1783,7 +1783,7 @@ ErrHandler3:
                             drDBRow("Component") = strFileName
                             drDBRow("Signature") = sig
                             dtMatches.ImportRow(drDBRow)
-                            Select Case pigweed
+                            Select Case matchCase
 
                                 '1 Row found in DB and on first pass
                                 Case 1

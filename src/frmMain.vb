@@ -33,7 +33,7 @@ Public Class frmMain
 
         Dim intFile As Integer
         Dim strFileName As String, Verif_File As Boolean
-        Dim intBytesCount As Integer
+        Dim intMaxNumber As Integer
 
         On Error GoTo ErrHandler
 
@@ -52,13 +52,13 @@ Public Class frmMain
         Dim files() As String = dlgOpen.FileNames
 
         'Gets the Upper Bound of the array that store the filenames
-        intBytesCount = UBound(files)
+        intMaxNumber = UBound(files)
 
         'If the strFileExp file has been selected as an output file, runs this block
         If File.Exists(strFileExp) = True Then
 
             'Starts a loop that will run until all of the files selected have been checked
-            For intFile = 0 To intBytesCount
+            For intFile = 0 To intMaxNumber
 
                 'fetches the filenames and brings the path with it
                 strFileName = System.IO.Path.GetFileName(files(intFile))
@@ -101,15 +101,15 @@ Public Class frmMain
         End If
 
         'Starts the progress bar
-        intBytesCount = UBound(files)
+        intMaxNumber = UBound(files)
         ProgressBar1.Visible = True
-        ProgressBar1.Maximum = (intBytesCount + 1)
+        ProgressBar1.Maximum = (intMaxNumber + 1)
 
         'Sets the file count back to zero and runs through the array of selected files that
         'will need to be signatured
         Select Case strSigMethod
             Case "MD5"
-                For intFile = 0 To intBytesCount
+                For intFile = 0 To intMaxNumber
 
                     'Runs the function to ge a signature from the specified file
                     Dim Result As Object = ComputeMD5Hash(CStr(files(intFile)))
@@ -139,7 +139,7 @@ Public Class frmMain
 
                 'Otherwise, the output is a SHA1 signature
             Case "SHA1"
-                For intFile = 0 To intBytesCount
+                For intFile = 0 To intMaxNumber
 
                     Dim Result As Object = ComputeSHA1Hash(CStr(files(intFile)))
                     strFileName = Path.GetFileName(CStr(files(intFile)))
@@ -165,7 +165,7 @@ Public Class frmMain
 
                 'Otherwise, the signature will be both MD5 and SHA
             Case "MD5 & SHA1"
-                For intFile = 0 To intBytesCount
+                For intFile = 0 To intMaxNumber
 
                     ' run both signatures and load to "result" and "result2"
                     Dim Result As Object = ComputeMD5Hash(CStr(files(intFile)))
@@ -203,7 +203,7 @@ Public Class frmMain
 
                 'Otherwise, the signature is SHA256 (aka. SHA2)
             Case "SHA256"
-                For intFile = 0 To intBytesCount
+                For intFile = 0 To intMaxNumber
                     Dim Result As Object = ComputeSHA256Hash(CStr(files(intFile)))
                     strFileName = Path.GetFileName(CStr(files(intFile)))
                     ProgressBar1.Value += 1
@@ -432,7 +432,7 @@ ErrHandler:
 
         Dim files As String() = CType(e.Data.GetData(DataFormats.FileDrop, False), String())
         Dim dropped As String() = files
-        Dim intBytes As Long = UBound(files)
+        Dim intMaxDropped As Long = UBound(files)
 
         'Test if what is dropped in the grid is a file or a folder
         'Changes the list of selected items to include subfolder items
@@ -443,7 +443,7 @@ ErrHandler:
         Dim holdEntry As String
         Dim entryCount As Int32
 
-        For y = 0 To intBytes
+        For y = 0 To intMaxDropped
 
             'New function to get a directory listing and store a list of subdirectories to the
             'string array named subdirectoryEntries
@@ -735,12 +735,12 @@ ErrHandler:
                 'to be used for comparison
                 Dim Defkey1 As String = "Kp%d*4fJI94$(#@!jFEij49&*%&+1Qak"
                 Dim Defkey2 As String = "q*kd8^**^%dkKKE("
-                Dim EncFileName As String
-                EncFileName = System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
+                Dim appDataPath As String
+                appDataPath = System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
                 Dim source_fn As String = dlgOpen.FileName
 
                 'Changes the filename to the DBComparefile listed in the target path
-                DBfilename = EncFileName & Path.DirectorySeparatorChar & "DBCompareFile.xml"
+                DBfilename = appDataPath & Path.DirectorySeparatorChar & "DBCompareFile.xml"
                 decfilename = DBfilename & "1"
 
                 'If the files already exists it is deleted and replaced with the current encrypted

@@ -870,19 +870,19 @@ ErrHandler:
         Dim fsInput As New FileStream(sInputFilename, FileMode.Open, FileAccess.Read)
         Dim fsEncrypted As New FileStream(sOutputFilename, FileMode.Create, FileAccess.Write)
 
-        Dim DES As New RijndaelManaged
+        Dim rijndael As New RijndaelManaged
 
-        DES.Key = System.Text.Encoding.ASCII.GetBytes(sKey)
-        DES.IV = System.Text.Encoding.ASCII.GetBytes(ivKey)
+        rijndael.Key = System.Text.Encoding.ASCII.GetBytes(sKey)
+        rijndael.IV = System.Text.Encoding.ASCII.GetBytes(ivKey)
 
-        Dim desencrypt As ICryptoTransform = DES.CreateEncryptor()
-        Dim DESStream As New CryptoStream(fsEncrypted, desencrypt, CryptoStreamMode.Write)
+        Dim encryptor As ICryptoTransform = rijndael.CreateEncryptor()
+        Dim cipherStream As New CryptoStream(fsEncrypted, encryptor, CryptoStreamMode.Write)
         Dim bArrayIn(CInt(fsInput.Length - 1)) As Byte
 
         fsInput.Read(bArrayIn, 0, bArrayIn.Length)
         fsInput.Close()
-        DESStream.Write(bArrayIn, 0, bArrayIn.Length)
-        DESStream.Close()
+        cipherStream.Write(bArrayIn, 0, bArrayIn.Length)
+        cipherStream.Close()
 
     End Sub
 
@@ -894,28 +894,28 @@ ErrHandler:
         '           (string): ivKey: used to start the decryption process
         'Returns:   No return values
 
-        Dim DES As New RijndaelManaged
+        Dim rijndael As New RijndaelManaged
 
         On Error GoTo unknownError
 
         'Compile the key to be used to decrypt the file
-        DES.Key = System.Text.Encoding.ASCII.GetBytes(sKey)
-        DES.IV = System.Text.Encoding.ASCII.GetBytes(ivKey)
+        rijndael.Key = System.Text.Encoding.ASCII.GetBytes(sKey)
+        rijndael.IV = System.Text.Encoding.ASCII.GetBytes(ivKey)
 
         'This starts the sequence to read the file
         Dim fsInput As New FileStream(sInputFilename, FileMode.Open, FileAccess.Read)
-        'Instantiates the DES with information necessary to decrypt the file
-        Dim desdencrypt As ICryptoTransform = DES.CreateDecryptor()
+        'Instantiates the decryptor with information necessary to decrypt the file
+        Dim decryptor As ICryptoTransform = rijndael.CreateDecryptor()
 
         'Sets the encrypted stream to be the contents of the FileInput until
         'it is accessed by the Streamreader. Once it is accessed, the original
         'file will be replaced by the unencrypted version
-        Dim DESStream As New CryptoStream(fsInput, desdencrypt, CryptoStreamMode.Read)
+        Dim cipherStream As New CryptoStream(fsInput, decryptor, CryptoStreamMode.Read)
 
         'This is the stream that will hold the unencrypted content
         Dim srUnencryptedFile As New StreamWriter(sOutputFilename)
 
-        srUnencryptedFile.Write(New StreamReader(DESStream).ReadToEnd())
+        srUnencryptedFile.Write(New StreamReader(cipherStream).ReadToEnd())
 
 
 unknownError:
@@ -1092,18 +1092,18 @@ unknownError:
 
         Dim fsInput As FileStream = Nothing
         Try
-            Dim DES As New RijndaelManaged
-            DES.Key = System.Text.Encoding.ASCII.GetBytes(sKey)
-            DES.IV = System.Text.Encoding.ASCII.GetBytes(ivKey)
+            Dim rijndael As New RijndaelManaged
+            rijndael.Key = System.Text.Encoding.ASCII.GetBytes(sKey)
+            rijndael.IV = System.Text.Encoding.ASCII.GetBytes(ivKey)
 
             fsInput = New FileStream(sInputFilename, FileMode.Open, FileAccess.Read)
 
-            Dim desdencrypt As ICryptoTransform = DES.CreateDecryptor()
+            Dim decryptor As ICryptoTransform = rijndael.CreateDecryptor()
 
-            Dim DESStream As New CryptoStream(fsInput, desdencrypt, CryptoStreamMode.Read)
+            Dim cipherStream As New CryptoStream(fsInput, decryptor, CryptoStreamMode.Read)
 
             Dim srUnencryptedFile As New StreamWriter(sOutputFilename)
-            srUnencryptedFile.Write(New StreamReader(DESStream).ReadToEnd())
+            srUnencryptedFile.Write(New StreamReader(cipherStream).ReadToEnd())
             srUnencryptedFile.Flush()
             srUnencryptedFile.Close()
         Catch ex As System.Security.Cryptography.CryptographicException

@@ -42,7 +42,7 @@ Public Class frmMain
         'Generates the open file dialog box
         With dlgOpen
             .Title = "Select files to signature"
-            .Multiselect() = True
+            .Multiselect = True
             .Filter = "All Files(*.*)|*.*"
             If .ShowDialog() <> DialogResult.OK Then Exit Sub
 
@@ -67,7 +67,7 @@ Public Class frmMain
                 'The form lets the file to be written to. Each file name selected for
                 'signature is compared to see if it is already in the designated
                 'output file
-                Dim sr As StreamReader = New StreamReader(CStr(strFileExp))
+                Dim sr As StreamReader = New StreamReader(strFileExp)
 
                 'Begins to CHeck to see if the file is already in the designated file
                 If sr.ReadToEnd.IndexOf(strFileName) <> -1 Then
@@ -112,10 +112,10 @@ Public Class frmMain
                 For intFile = 0 To intMaxNumber
 
                     'Runs the function to ge a signature from the specified file
-                    Dim Result As Object = ComputeMD5Hash(CStr(files(intFile)))
+                    Dim Result As Object = ComputeMD5Hash(files(intFile))
 
                     'Gets the file name from the array and trims the path of the file
-                    strFileName = Path.GetFileName(CStr(files(intFile)))
+                    strFileName = Path.GetFileName(files(intFile))
 
                     'Incrament the analysis bar (ProgressBar1)
                     ProgressBar1.Value += 1
@@ -129,7 +129,7 @@ Public Class frmMain
                     'Adds the filename, MD5, and type from resultant signature
                     'to the file output file using a comma delimited file
                     If boolFileExp = True Then
-                        Dim sw1 As New StreamWriter(CStr(strFileExp), True)
+                        Dim sw1 As New StreamWriter(strFileExp, True)
                         sw1.WriteLine("""" & strFileName & """" & "," & """" & "MD5" & """" & "," & """3""," & """" & BytesToHex(Result) & """")
                         sw1.Close()
 
@@ -141,8 +141,8 @@ Public Class frmMain
             Case "SHA1"
                 For intFile = 0 To intMaxNumber
 
-                    Dim Result As Object = ComputeSHA1Hash(CStr(files(intFile)))
-                    strFileName = Path.GetFileName(CStr(files(intFile)))
+                    Dim Result As Object = ComputeSHA1Hash(files(intFile))
+                    strFileName = Path.GetFileName(files(intFile))
                     ProgressBar1.Value += 1
 
                     'Adds the resultant signature to the grid
@@ -168,11 +168,11 @@ Public Class frmMain
                 For intFile = 0 To intMaxNumber
 
                     ' run both signatures and load to "result" and "result2"
-                    Dim Result As Object = ComputeMD5Hash(CStr(files(intFile)))
-                    Dim Result2 As Object = ComputeSHA1Hash(CStr(files(intFile)))
+                    Dim Result As Object = ComputeMD5Hash(files(intFile))
+                    Dim Result2 As Object = ComputeSHA1Hash(files(intFile))
 
                     'Set file name and increment progress bar (ProgressBar1)
-                    strFileName = Path.GetFileName(CStr(files(intFile)))
+                    strFileName = Path.GetFileName(files(intFile))
                     ProgressBar1.Value += 1
 
 
@@ -204,8 +204,8 @@ Public Class frmMain
                 'Otherwise, the signature is SHA256 (aka. SHA2)
             Case "SHA256"
                 For intFile = 0 To intMaxNumber
-                    Dim Result As Object = ComputeSHA256Hash(CStr(files(intFile)))
-                    strFileName = Path.GetFileName(CStr(files(intFile)))
+                    Dim Result As Object = ComputeSHA256Hash(files(intFile))
+                    strFileName = Path.GetFileName(files(intFile))
                     ProgressBar1.Value += 1
 
 
@@ -236,10 +236,10 @@ ErrHandler:
         'Catches the error that might happen if too many files are selected at once.
         If Err.Description = "Too many files selected. Please select fewer files and try again." Then
             'Check to see if the description is a "too many files" error. If so,
-            MsgBox("You can't select more than 200 files at a time using the 'Sigs' button. 'Thank you Microsoft!'. Try using drag-and-drop or selecting fewer files.", CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, MsgBoxStyle), "Stop")
+            MsgBox("You can't select more than 200 files at a time using the 'Sigs' button. 'Thank you Microsoft!'. Try using drag-and-drop or selecting fewer files.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Stop")
 
         ElseIf Err.Description <> "" Then
-            MsgBox(Err.Description, CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, MsgBoxStyle), "Error")
+            MsgBox(Err.Description, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Error")
         End If
 
     End Sub
@@ -456,7 +456,7 @@ ErrHandler:
                 testDirSize = testDirSize + DirSize(New System.IO.DirectoryInfo(dropped(y)))
 
                 If testDirSize > 104857600 Then
-                    If CStr(MsgBox("The object you have selected is larger than 100 Megabytes in size. Processing could take a long time and will use significant system resources. Do you wish to continue?", MsgBoxStyle.YesNo, "Warning")) = "7" Then
+                    If MsgBox("The object you have selected is larger than 100 Megabytes in size. Processing could take a long time and will use significant system resources. Do you wish to continue?", MsgBoxStyle.YesNo, "Warning") = MsgBoxResult.No Then
                         tooLong = True
                     End If
                 End If
@@ -519,7 +519,7 @@ ErrHandler:
             DBCompMode(files)
         Else
 
-            Dim intMaxNumber As Object = UBound(files)
+            Dim intMaxNumber As Integer = UBound(files)
 
             'Starts the progress bar
             ProgressBar1.Visible = True
@@ -634,7 +634,7 @@ ErrHandler:
         Dim eT As String = Err.Description
         ProgressBar1.Visible = False
         ProgressBar1.Value = 0
-        If eT <> "" Then MsgBox(eT, CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, MsgBoxStyle), "Error")
+        If eT <> "" Then MsgBox(eT, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Error")
 
     End Sub
 
@@ -796,7 +796,7 @@ ErrHandler:
                 'when the file already has been decrypted, reload the file to the DB compare
                 'file and pass it on to be analyzed
                 If decryptOK Then
-                    If decrypterr <> "True" Then
+                    If Not decrypterr Then
                         If DBfilename = "" Then
                             Exit Sub
                         Else
@@ -930,7 +930,7 @@ unknownError:
         'If the code loads the file and the file CANNOT be decrypted, the first pass
         'will fail.
         If strtestnr <> "" Then
-            If CStr(MsgBox("This file may not be encrypted. Do you wish to continue?", MsgBoxStyle.YesNo, "Warning")) = "7" Then
+            If MsgBox("This file may not be encrypted. Do you wish to continue?", MsgBoxStyle.YesNo, "Warning") = MsgBoxResult.No Then
                 'Cleans up and deletes the decryted file on the receiving side
                 System.IO.File.Delete(sOutputFilename)
 
@@ -1185,7 +1185,7 @@ unknownError:
         testDirSize = testDirSize + DirSize(New System.IO.DirectoryInfo(thePath))
 
         If testDirSize > 104857600 Then
-            If CStr(MsgBox("The object you have selected is larger than 100 Megabytes in size. Processing could take a long time and will use significant system resources. Do you wish to continue?", MsgBoxStyle.YesNo, "Warning")) = "7" Then
+            If MsgBox("The object you have selected is larger than 100 Megabytes in size. Processing could take a long time and will use significant system resources. Do you wish to continue?", MsgBoxStyle.YesNo, "Warning") = MsgBoxResult.No Then
                 tooLong = True
             End If
         End If
@@ -1381,10 +1381,10 @@ ErrHandler2:
 
         If Err.Description = "Too many files selected. Please select fewer files and try again." Then
             'Check to see if the description is a "too many files" error. If so,
-            MsgBox("You can't select more than 200 files at a time using the 'Sigs' button. Try using drag-and-drop or selecting fewer files.", CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, MsgBoxStyle), "Stop")
+            MsgBox("You can't select more than 200 files at a time using the 'Sigs' button. Try using drag-and-drop or selecting fewer files.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Stop")
 
         ElseIf Err.Description <> "" Then
-            MsgBox(Err.Description, CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, MsgBoxStyle), "Error")
+            MsgBox(Err.Description, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Error")
         End If
 
     End Sub
@@ -1615,10 +1615,10 @@ ErrHandler3:
 
         If Err.Description = "Too many files selected. Please select fewer files and try again." Then
             'Check to see if the description is a "too many files" error. If so,
-            MsgBox("You can't select more than 200 files at a time using the 'Sigs' button. Try using drag-and-drop or selecting fewer files.", CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, MsgBoxStyle), "Stop")
+            MsgBox("You can't select more than 200 files at a time using the 'Sigs' button. Try using drag-and-drop or selecting fewer files.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Stop")
 
         ElseIf Err.Description <> "" Then
-            MsgBox(Err.Description, CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, MsgBoxStyle), "Error")
+            MsgBox(Err.Description, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Error")
         End If
 
     End Sub
@@ -1861,7 +1861,7 @@ ErrHandler4:
         ProgressBar1.Value = 0
 
         Dim str As String = Err.Description
-        If str <> "" Then MsgBox(str, CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, MsgBoxStyle), "Error")
+        If str <> "" Then MsgBox(str, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Error")
 
     End Sub
 

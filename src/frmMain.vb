@@ -306,9 +306,6 @@ ErrHandler:
         'takes:     Takes the string of text as an input parameter
         'returns:   returns a string variabe
 
-        ' Convert the input string to a byte[]
-        Dim ByteSourceText As Byte() = Encoding.Unicode.GetBytes(SourceText)
-
         'Creates an instance of the algorithm class
         Dim Sha1 As New SHA1CryptoServiceProvider()
 
@@ -325,9 +322,6 @@ ErrHandler:
         'takes:     Takes the string of text as an input parameter
         'returns:   returns a string variabe
 
-        ' Convert the input string to a byte[]
-        Dim ByteSourceText As Byte() = Encoding.Unicode.GetBytes(SourceText)
-
         'Creates an instance of the algorithm class
         Dim Md5 As New MD5CryptoServiceProvider()
 
@@ -343,9 +337,6 @@ ErrHandler:
         'Purpose:   This function computes the SHA256 hash on a string of text
         'takes:     Takes the string of text as an input parameter
         'returns:   returns a string variabe
-
-        ' Convert the input string to a byte[]
-        Dim ByteSourceText As Byte() = Encoding.Unicode.GetBytes(SourceText)
 
         'Creates an instance of the algorithm class
         Dim sha256 As New SHA256Managed()
@@ -1828,8 +1819,6 @@ ErrHandler3:
         Dim dataView As DataView
         dataView = dsMatches.Tables("MatchList").DefaultView
         dataView.Sort = "Match ASC"
-
-        Dim contextMenu As New ContextMenu
 
 
         'write out the comparison file and DataSet to the grid

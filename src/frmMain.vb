@@ -463,8 +463,8 @@ ErrHandler:
                 Dim intFiles As Integer = 0
 
                 'Get all the files under the first file name in the files array
-                For Each xcntr As Object In subdirectoryEntries
-                    entryCount = System.IO.Directory.GetFiles(xcntr).Length
+                For Each dirEntry As Object In subdirectoryEntries
+                    entryCount = System.IO.Directory.GetFiles(dirEntry).Length
                     intFiles += entryCount
                 Next
 
@@ -474,8 +474,8 @@ ErrHandler:
                 ReDim Preserve files(newCounter + intFiles)
 
 
-                For Each xcntr As Object In subdirectoryEntries
-                    Dim filesDirectories() As String = System.IO.Directory.GetFiles(xcntr)
+                For Each dirEntry As Object In subdirectoryEntries
+                    Dim filesDirectories() As String = System.IO.Directory.GetFiles(dirEntry)
                     Dim intCounter As Integer = 0
 
                     For Each fsdir As String In filesDirectories
@@ -915,12 +915,12 @@ unknownError:
         fsInput.Flush()
         fsInput.Close()
 
-        Dim strtestnr As String = Err.Description
+        Dim strError As String = Err.Description
 
         'Checks to see if the file is correctly unencrypted and loaded correctly.
         'If the code loads the file and the file CANNOT be decrypted, the first pass
         'will fail.
-        If strtestnr <> "" Then
+        If strError <> "" Then
             If MsgBox("This file may not be encrypted. Do you wish to continue?", MsgBoxStyle.YesNo, "Warning") = MsgBoxResult.No Then
                 'Cleans up and deletes the decryted file on the receiving side
                 System.IO.File.Delete(sOutputFilename)
@@ -1201,10 +1201,10 @@ unknownError:
         Dim holdEntry As String
 
         'Loop through the subdirectories above the starting directory
-        For Each xcntr As Object In subdirectoryEntries
+        For Each dirEntry As Object In subdirectoryEntries
 
             'Get file list of directory at the first level
-            Dim filesCount As Int32 = System.IO.Directory.GetFiles(xcntr).Length
+            Dim filesCount As Int32 = System.IO.Directory.GetFiles(dirEntry).Length
 
             'The variabe filesCntr adds the total number of files in the placeholder more context sensitive
             filesCntr = filesCntr + filesCount
@@ -1214,10 +1214,10 @@ unknownError:
         Dim dirs(filesCntr - 1) As Object
 
         'Rescan the directory list
-        For Each xcntr As Object In subdirectoryEntries
+        For Each dirEntry As Object In subdirectoryEntries
 
             'Store filenames to array of files
-            Dim filesDirectories() As String = System.IO.Directory.GetFiles(xcntr)
+            Dim filesDirectories() As String = System.IO.Directory.GetFiles(dirEntry)
             Dim count As Int32 = 0
 
             'Read the files from each loop above to the array of files
@@ -1446,10 +1446,10 @@ ErrHandler2:
         Dim intFiles As Integer = 0
 
         'Loop through the subdirectories above the starting directory
-        For Each xcntr As Object In subdirectoryEntries
+        For Each dirEntry As Object In subdirectoryEntries
 
             'Get file list of directory at the first level
-            Dim intFileCount As Int32 = System.IO.Directory.GetFiles(xcntr).Length
+            Dim intFileCount As Int32 = System.IO.Directory.GetFiles(dirEntry).Length
 
             'Increment int so it does not variable with every run
             intFiles += intFileCount
@@ -1459,9 +1459,9 @@ ErrHandler2:
         ReDim sig(intFiles)
 
         'Rescan the directory list
-        For Each xcntr As Object In subdirectoryEntries
+        For Each dirEntry As Object In subdirectoryEntries
 
-            Dim filesDirectories() As String = System.IO.Directory.GetFiles(xcntr)
+            Dim filesDirectories() As String = System.IO.Directory.GetFiles(dirEntry)
             Dim count As Int32 = 0
 
             For Each fsdir As String In filesDirectories
